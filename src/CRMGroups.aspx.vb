@@ -83,9 +83,9 @@ Partial Public Class CRM_CRMGroups
                 sb.AppendLine("<td class='CrmTdBorder' style='width: 5%;'>")
                 sb.AppendLine("   ")
                 sb.AppendLine("</td>")
+                sb.AppendLine("</tr>")
             Next
             sb.AppendLine("</tbody>")
-            sb.AppendLine("</tr>")
             sb.AppendLine("</table>")
             ' Assigned only after the loop finishes, so an exception midway leaves the previous
             ' content in place.

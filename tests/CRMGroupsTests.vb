@@ -90,6 +90,9 @@ Public Class CRMGroupsTests
                           "2|(0)|No name|Inactive|G2",
                           "3|Support  (0)|Help desk|Inactive|G3"},
                          rows.Select(Function(m) String.Join("|", m.Groups.Values.Skip(1).Select(Function(g) g.Value))).ToArray())
+            ' The header row and each group's row are closed, and nothing follows the body.
+            Assert.Equal(4, Regex.Matches(html, "</td>\s*</tr>").Count)
+            Assert.Matches("</tr>\s*</tbody>\s*</table>", html)
         End Using
     End Function
 
