@@ -63,7 +63,7 @@ Partial Public Class CRM_CRMGroups
                 sb.AppendLine("<div class='crmtddiv CRMFontColor' >")
                 ' A null name renders as empty text. The count follows after two spaces, so
                 ' "Sales" with 4 agents gives "Sales  (4)".
-                sb.AppendLine(HttpUtility.HtmlEncode(If(IsDBNull(drSGMrecords("SGC_DESC")) = False, drSGMrecords("SGC_DESC").ToString, "")) & HttpUtility.HtmlEncode(("  (" + drSGMrecords("AGENTSCOUNT").ToString) + ")"))
+                sb.AppendLine(HttpUtility.HtmlEncode(If(IsDBNull(drSGMrecords("SGC_DESC")) = False, drSGMrecords("SGC_DESC").ToString, "")) & HttpUtility.HtmlEncode("  (" + drSGMrecords("AGENTSCOUNT").ToString + ")"))
                 sb.AppendLine("</div>")
                 sb.AppendLine("<div class='TrDescription'>")
                 sb.AppendLine(HttpUtility.HtmlEncode(If(IsDBNull(drSGMrecords("SGC_DESCINFO")) = False, drSGMrecords("SGC_DESCINFO").ToString, "")))
