@@ -112,7 +112,7 @@ Public Class CRMGroupsTests
             Dim response = Await client.GetAsync(PageUrl)
             Assert.Equal(HttpStatusCode.Found, response.StatusCode)
             Assert.Equal("/Login.aspx?ReturnUrl=%2fCRM%2fCRMGroups.aspx", response.Headers.Location.OriginalString)
-            Assert.Contains("name=""UserName""", Await client.GetStringAsync(response.Headers.Location.OriginalString.Insert(0, BaseUrl)))
+            Assert.Contains("name=""UserName""", Await client.GetStringAsync(BaseUrl & response.Headers.Location.OriginalString))
             Dim signIn = Await SignInAsync(client)
             Assert.Equal("/CRM/CRMGroups.aspx", signIn.Headers.Location.OriginalString)
             Dim page = Await client.GetStringAsync(PageUrl)
