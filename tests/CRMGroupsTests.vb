@@ -51,8 +51,8 @@ Public Class CRMGroupsTests
         Return Await client.GetStringAsync(PageUrl)
     End Function
 
-    ''' <summary>The async postback that the browser's script sends when btnloadrpt is clicked.</summary>
-    Private Shared Async Function ReloadAsync(client As HttpClient, page As String) As Task(Of HttpResponseMessage)
+    ''' <summary>Sends the async postback that the browser's script sends when btnloadrpt is clicked; returns the reply's body.</summary>
+    Private Shared Async Function ReloadAsync(client As HttpClient, page As String) As Task(Of String)
         Dim fields As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(page, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
             fields(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
@@ -62,7 +62,7 @@ Public Class CRMGroupsTests
         fields("__ASYNCPOST") = "true"
         Dim request As New HttpRequestMessage(HttpMethod.Post, PageUrl) With {.Content = New FormUrlEncodedContent(fields)}
         request.Headers.Add("X-MicrosoftAjax", "Delta=true")
-        Return Await client.SendAsync(request)
+        Return Await (Await client.SendAsync(request)).Content.ReadAsStringAsync()
     End Function
 
     <Fact>
@@ -120,7 +120,7 @@ Public Class CRMGroupsTests
 
             ' The gate runs on postbacks too: the same postback from a visitor with no session.
             Using stranger = NewClient()
-                Dim reload = Await (Await ReloadAsync(stranger, page)).Content.ReadAsStringAsync()
+                Dim reload = Await ReloadAsync(stranger, page)
                 Assert.Contains("|pageRedirect||/Login.aspx?ReturnUrl=%2fCRM%2fCRMGroups.aspx|", reload)
             End Using
         End Using
@@ -132,7 +132,7 @@ Public Class CRMGroupsTests
         Using client = NewClient()
             Dim page = Await OpenSignedInAsync(client)
             AddGroup("G2", "Support", "Help desk", "Y", 1)
-            Dim reload = Await (Await ReloadAsync(client, page)).Content.ReadAsStringAsync()
+            Dim reload = Await ReloadAsync(client, page)
             Assert.Matches("^\d+\|updatePanel\|ctl00_ContentPlaceHolder1_UpdatePanel1\|", reload)
             Assert.Contains("Support  (1)", reload)
         End Using
@@ -146,7 +146,7 @@ Public Class CRMGroupsTests
             Execute("ALTER TABLE CRM_SUBGROUPS RENAME TO CRM_SUBGROUPS_OFF")
             Dim reload As String
             Try
-                reload = Await (Await ReloadAsync(client, page)).Content.ReadAsStringAsync()
+                reload = Await ReloadAsync(client, page)
             Finally
                 Execute("ALTER TABLE CRM_SUBGROUPS_OFF RENAME TO CRM_SUBGROUPS")
             End Try
